@@ -144,12 +144,13 @@ Module Program
                     If reader.FieldCount > 0 Then
                         w.Write(CByte(&H81))
                         w.Write(CUShort(reader.FieldCount))
+                        Dim sizes(reader.FieldCount - 1) As Integer
                         For i As Integer = 0 To reader.FieldCount - 1
                             w.Write(0) ' user type
                             w.Write(CUShort(1)) ' nullable
-                            Dim size As Integer = IntegerSize(reader.GetFieldType(i))
-                            If size > 0 Then
-                                w.Write(New Byte() {&H26, CByte(size)}) ' INTN
+                            sizes(i) = IntegerSize(reader.GetFieldType(i))
+                            If sizes(i) > 0 Then
+                                w.Write(New Byte() {&H26, CByte(sizes(i))}) ' INTN
                             Else
                                 w.Write(New Byte() {&HE7, &H40, &H1F, 9, 4, &HD0, 0, &H34}) ' NVARCHAR(4000)
                             End If
@@ -159,7 +160,7 @@ Module Program
                         Do While reader.Read()
                             w.Write(CByte(&HD1))
                             For i As Integer = 0 To reader.FieldCount - 1
-                                WriteValue(w, reader.GetValue(i), IntegerSize(reader.GetFieldType(i)))
+                                WriteValue(w, reader.GetValue(i), sizes(i))
                             Next
                             rows += 1
                         Loop
