@@ -129,38 +129,41 @@ Public Class Dia_担当者検索
 
         objCnct.Open()
 
-        objCmm = New SqlClient.SqlCommand(strSQL, objCnct)
-        objReader = objCmm.ExecuteReader()
-        objCmm.Dispose()
+        Try
+            objCmm = New SqlClient.SqlCommand(strSQL, objCnct)
+            objReader = objCmm.ExecuteReader()
+            objCmm.Dispose()
 
-        dgv_一覧.Rows.Clear()
+            dgv_一覧.Rows.Clear()
 
-        Do While objReader.Read()
+            Do While objReader.Read()
 
-            LResult(0) = objReader("担当者CD").ToString
-            LResult(1) = objReader("担当者名").ToString
-            LResult(2) = objReader("略称").ToString
-            LResult(3) = objReader("担当者区分名").ToString
-            LResult(4) = objReader("有効FLG").ToString
+                LResult(0) = objReader("担当者CD").ToString
+                LResult(1) = objReader("担当者名").ToString
+                LResult(2) = objReader("略称").ToString
+                LResult(3) = objReader("担当者区分名").ToString
+                LResult(4) = objReader("有効FLG").ToString
 
-            ' A null flag reads as "" and Val gives 0, so it shows ◎; 1 shows ×, any other value
-            ' stays blank.
-            LFCnt = Val(LResult(4))
-            If LFCnt = 0 Then
-                LResult(4) = "◎"
-            ElseIf LFCnt = 1 Then
-                LResult(4) = "×"
-            Else
-                LResult(4) = ""
-            End If
+                ' A null flag reads as "" and Val gives 0, so it shows ◎; 1 shows ×, any other value
+                ' stays blank.
+                LFCnt = Val(LResult(4))
+                If LFCnt = 0 Then
+                    LResult(4) = "◎"
+                ElseIf LFCnt = 1 Then
+                    LResult(4) = "×"
+                Else
+                    LResult(4) = ""
+                End If
 
-            ' Values must follow the designer column order コード, 氏名, 略称, 区分, 有効, because selection
-            ' reads columns 0 and 1.
-            dgv_一覧.Rows.Add(LResult(0), LResult(1), LResult(2), LResult(3), LResult(4))
-        Loop
+                ' Values must follow the designer column order コード, 氏名, 略称, 区分, 有効, because selection
+                ' reads columns 0 and 1.
+                dgv_一覧.Rows.Add(LResult(0), LResult(1), LResult(2), LResult(3), LResult(4))
+            Loop
 
-        objReader.Close()
-        objCnct.Close()
+            objReader.Close()
+        Finally
+            objCnct.Close()
+        End Try
 
         dgv_一覧.ClearSelection()
 
