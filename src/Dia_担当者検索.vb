@@ -180,7 +180,7 @@ Public Class Dia_担当者検索
     ''' <summary>
     ''' KeyPreview is on, so these keys reach the form even while the grid has focus.
     ''' </summary>
-    Private Sub Dia9002_担当者検索_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Dia_担当者検索_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.F1
                 btn_選択.PerformClick()
@@ -191,7 +191,7 @@ Public Class Dia_担当者検索
         End Select
     End Sub
 
-    Private Sub Dia9002_担当者検索_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Dia_担当者検索_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call Init_Form()
         Call Set_List()
     End Sub
