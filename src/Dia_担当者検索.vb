@@ -97,7 +97,6 @@ Public Class Dia_担当者検索
 
         Dim LResult() As String = New String(4) {}
         Dim LFCnt As Double
-        Dim LCnt As Integer
 
         Dim strSQL As String
 
@@ -214,7 +213,7 @@ Public Class Dia_担当者検索
 
                     Me.Close()
                 Else
-                    MessageBox.Show("有効な行が選択されていません。", "確認 - " & m_Local.strAppTitle & "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show("有効な行が選択されていません。", "確認 - " & m_Local.strAppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             Case "btn_閉じる"
                 ' Cancelling resets the results, so the caller sees 確定 False, code 0 and an empty
