@@ -96,7 +96,7 @@ Public Class Dia_担当者検索
         '担当者一覧を取得
 
         Dim LResult() As String = New String(4) {}
-        Dim LFCnt As Double
+        Dim L有効FLG As Double
 
         Dim strSQL As String
 
@@ -145,10 +145,10 @@ Public Class Dia_担当者検索
 
                 ' A null flag reads as "" and Val gives 0, so it shows ◎; 1 shows ×, any other value
                 ' stays blank.
-                LFCnt = Val(LResult(4))
-                If LFCnt = 0 Then
+                L有効FLG = Val(LResult(4))
+                If L有効FLG = 0 Then
                     LResult(4) = "◎"
-                ElseIf LFCnt = 1 Then
+                ElseIf L有効FLG = 1 Then
                     LResult(4) = "×"
                 Else
                     LResult(4) = ""
